@@ -712,7 +712,7 @@ Public Class MainForm
                 _AddToLog("CleanUp Failed")
                 ' This path adds to _ExceptionMessage without calling ErrorMessage.UpdateErrors,
                 ' so the message surfaces only through the final check in Install.
-                _ExceptionMessage = _ExceptionMessage & "Ranger File Copy did NOT Complete!" & vbCrLf & ex.ToString & vbCrLf & vbCrLf
+                _ExceptionMessage = _ExceptionMessage & "CleanUp did NOT Complete!" & vbCrLf & ex.ToString & vbCrLf & vbCrLf
             End If
         End Try
     End Sub

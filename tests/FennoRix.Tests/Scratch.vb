@@ -25,9 +25,12 @@ Module Scratch
         Return MyProject.Forms.MainForm
     End Function
 
+    Public Function LogFile(Kind As String) As String
+        Return "C:\ProgramData\Quarevo\Quarevo_" & Date.Now.ToString("yyyyMMdd") & "_" & Kind & ".txt"
+    End Function
+
     ''' <summary>The entries of today's install or error log, without their times.</summary>
     Public Function LogEntries(Kind As String) As String()
-        Dim LogFile As String = "C:\ProgramData\Quarevo\Quarevo_" & Date.Now.ToString("yyyyMMdd") & "_" & Kind & ".txt"
-        Return Array.ConvertAll(File.ReadAllLines(LogFile), Function(L) If(L.Contains(" - "), L.Substring(L.IndexOf(" - ") + 3), L))
+        Return Array.ConvertAll(File.ReadAllLines(LogFile(Kind)), Function(L) If(L.Contains(" - "), L.Substring(L.IndexOf(" - ") + 3), L))
     End Function
 End Module

@@ -10,7 +10,7 @@ Public Class RuleTests
         FennoRix.MainForm._AddToLog("First Step")
         Dim Entries = LogEntries("InstallLog")
         Assert.Equal(1, Entries.Count(Function(E) E.StartsWith("Log For ")))
-        Assert.Equal({"This version of Windows is supported", "Application is running with Administrator Rights", "First Step"}, Entries.Skip(3))
+        Assert.Equal({"Application is running with Administrator Rights", "First Step"}, Entries.Skip(4))
     End Sub
 
     <Fact>

@@ -2,7 +2,7 @@ Imports FennoRix.My
 Imports Microsoft.Win32
 
 Public Class JobTests
-    Private Const Zones As String = "HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\"
+    Private Const InternetSettings As String = "HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\"
     Private Const RangerFolder As String = "C:\Program Files (x86)\Silver Bullet Technology"
 
     <Fact>
@@ -45,8 +45,8 @@ Public Class JobTests
         For Each Alternatiff In {"Front.tif", "alttiff.inf", "alttiff.ocx", "alttifflicense.dat"}
             Assert.True(File.Exists("C:\Program Files (x86)\Carreker\Alternatiff\" & Alternatiff), Alternatiff)
         Next
-        Assert.Equal(2, Registry.GetValue(Zones & "ZoneMap\Domains\webcapture.example", "*", Nothing))
-        Assert.Equal(0, Registry.GetValue(Zones & "Zones\2", "1200", Nothing))
+        Assert.Equal(2, Registry.GetValue(InternetSettings & "ZoneMap\Domains\webcapture.example", "*", Nothing))
+        Assert.Equal(0, Registry.GetValue(InternetSettings & "Zones\2", "1200", Nothing))
         Assert.Equal(2, Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Ole", "LegacyAuthenticationLevel", Nothing))
 
         Dim Exceptions = FennoRix.MainForm._ExceptionMessage

@@ -130,6 +130,7 @@ Public Class MainForm
             AdminCheck()
         Else
             _OSSupport = "This version of Windows is NOT supported"
+            MainInfoTB.Text = _OSSupport
         End If
     End Sub
     Public Sub AdminCheck()
@@ -659,10 +660,10 @@ Public Class MainForm
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "2201", "00000000", RegistryValueKind.DWord)
 
             'Disable SSL Caching
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\", "DisableChachingOfSSLPages", "00000000", RegistryValueKind.DWord)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\", "DisableCachingOfSSLPages", "00000001", RegistryValueKind.DWord)
 
             'Setting TLS to 1.2
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\", "SyncMode5", "00000002", RegistryValueKind.DWord)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\", "SecureProtocols", &H800, RegistryValueKind.DWord)
             _AddToLog("ActiveX Settings Complete")
         Catch ex As Exception
             _ExceptionMessage = _ExceptionMessage & "ActiveX Setting Changes did NOT Complete!" & vbCrLf & ex.ToString & vbCrLf & vbCrLf
@@ -675,7 +676,7 @@ Public Class MainForm
         Try
             ' Writes under HKEY_LOCAL_MACHINE need Administrator rights. Without them the first
             ' call throws and none of the three values is written.
-            My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentControlSet\Services\USB\", "DisableSelectiveSuspend", "00000001", RegistryValueKind.DWord)
+            My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\USB\", "DisableSelectiveSuspend", "00000001", RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Ole", "LegacyAuthenticationLevel", "00000002", RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Ole", "LegacyImpersonationLevel", "00000002", RegistryValueKind.DWord)
             _AddToLog("System Config Changes Complete")

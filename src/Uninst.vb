@@ -57,8 +57,10 @@ Public Class Uninst
                 MainForm.Install()
             End If
         Catch ex As Exception
-            ' Any failure ends here without calling Install.
+            ' Any failure is recorded and shown, then the install goes ahead without the removal.
+            MainForm._ExceptionMessage = MainForm._ExceptionMessage & "Uninstall Encountered an Error!" & vbNewLine & ex.ToString & vbNewLine & vbNewLine
             ErrorMessage.UpdateErrors()
+            MainForm.Install()
         End Try
     End Sub
     Private Sub NoButton_Click(sender As Object, e As EventArgs) Handles NoButton.Click

@@ -18,10 +18,10 @@ Public Class UninstScripts
             Threading.Thread.Sleep(3000)
             MainForm._AddToLog("Uninstalling Panini drivers")
             Dim PaniniScannerExe As String
-            ' Directory.Delete throws if _RangerLocal is missing, which jumps to the catch and
-            ' leaves the Panini folder in place. This routine never calls Other or
-            ' MainForm.Install.
-            IO.Directory.Delete(Uninst._RangerLocal, True)
+            ' This routine never calls Other or MainForm.Install.
+            If My.Computer.FileSystem.DirectoryExists(Uninst._RangerLocal) Then
+                IO.Directory.Delete(Uninst._RangerLocal, True)
+            End If
             ' On a 64-bit Windows, 32-bit programs install under Program Files (x86).
             If MainForm._Is64BitOperatingSystem() Then
                 PaniniScannerExe = "C:\Program Files (x86)\Panini\"
@@ -46,6 +46,13 @@ Public Class UninstScripts
             MainForm._AddToLog("Uninstalling Smartource PVA and SmartSource Elite drivers")
 
             If My.Computer.FileSystem.FileExists(Uninst._RangerLocal & "Ranger\Scanner Plug-ins\Burroughs-SmartPVA\Uninstaller.exe") Then
+                rUninst.StartInfo.FileName = Uninst._RangerLocal & "Ranger\Scanner Plug-ins\Burroughs-SmartPVA\Uninstaller.exe"
+                rUninst.StartInfo.Arguments = "/S"
+                rUninst.StartInfo.UseShellExecute = False
+                rUninst.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                rUninst.StartInfo.CreateNoWindow = True
+                rUninst.Start()
+                rUninst.WaitForExit()
                 ' Directory.Move throws an IOException if C:\ToBeDeleted already exists or if
                 ' _RangerLocal sits on another volume, and the catch then skips every step below.
                 IO.Directory.Move(Uninst._RangerLocal, "C:\ToBeDeleted\")
@@ -113,10 +120,10 @@ Public Class UninstScripts
             Uninst.Close()
             MainForm._AddToLog("Uninstalling CR50 CR80 drivers")
             If My.Computer.FileSystem.FileExists(Uninst._RangerLocal & "Ranger\Scanner Plug-ins\Canon-CR50CR80\Uninstaller.exe") Then
-                ' Arguments and window settings are not set here, so rUninst keeps whatever an
-                ' earlier routine gave it; on the first use of rUninst the uninstaller starts with
-                ' no arguments and a visible window.
                 rUninst.StartInfo.FileName = Uninst._RangerLocal & "Ranger\Scanner Plug-ins\Canon-CR50CR80\Uninstaller.exe"
+                rUninst.StartInfo.Arguments = "/S"
+                rUninst.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                rUninst.StartInfo.CreateNoWindow = True
                 rUninst.StartInfo.UseShellExecute = False
                 rUninst.StartInfo.RedirectStandardInput = False
                 rUninst.StartInfo.RedirectStandardOutput = False
@@ -138,7 +145,8 @@ Public Class UninstScripts
             Uninst.Close()
             MainForm._AddToLog("Uninstalling CR135 CR190 drivers")
             ' If both uninstallers exist, the second assignment below wins, so
-            ' uninst_CR-135i_CR-190i.exe is the one run.
+            ' uninst_CR-135i_CR-190i.exe is the one run. If neither exists, nothing is run.
+            rUninst.StartInfo.FileName = ""
             If My.Computer.FileSystem.FileExists(Uninst._RangerLocal & "Ranger\Scanner Plug-ins\Canon-CR135iCR190i\Uninstaller.exe") Then
                 rUninst.StartInfo.FileName = Uninst._RangerLocal & "Ranger\Scanner Plug-ins\Canon-CR135iCR190i\Uninstaller.exe"
             End If
@@ -150,8 +158,10 @@ Public Class UninstScripts
             rUninst.StartInfo.RedirectStandardOutput = False
             rUninst.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             rUninst.StartInfo.CreateNoWindow = True
-            rUninst.Start()
-            rUninst.WaitForExit()
+            If rUninst.StartInfo.FileName <> "" Then
+                rUninst.Start()
+                rUninst.WaitForExit()
+            End If
 
             filedeletion.StartInfo.FileName = Uninst._RangerLocal & "Ranger\Ranger Uninstall.exe"
             filedeletion.StartInfo.Arguments = "/S"
@@ -159,8 +169,10 @@ Public Class UninstScripts
             filedeletion.StartInfo.RedirectStandardOutput = False
             filedeletion.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             filedeletion.StartInfo.CreateNoWindow = True
-            filedeletion.Start()
-            filedeletion.WaitForExit()
+            If My.Computer.FileSystem.FileExists(filedeletion.StartInfo.FileName) Then
+                filedeletion.Start()
+                filedeletion.WaitForExit()
+            End If
 
             MainForm._AddToLog("CR190 uninstallation complete")
             ' Same cleanup as Other, done inline, followed by MainForm.Install.
@@ -270,8 +282,10 @@ Public Class UninstScripts
                 FileDeleterProcess.StartInfo.RedirectStandardOutput = False
                 FileDeleterProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                 FileDeleterProcess.StartInfo.CreateNoWindow = True
-                FileDeleterProcess.Start()
-                FileDeleterProcess.WaitForExit()
+                If My.Computer.FileSystem.FileExists(FileDeleterProcess.StartInfo.FileName) Then
+                    FileDeleterProcess.Start()
+                    FileDeleterProcess.WaitForExit()
+                End If
                 ' Cleanup and reinstall run only when the Ranger folder exists.
                 Other()
             End If
@@ -385,11 +399,18 @@ Public Class UninstScripts
                 RDMCORP = "C:\Program Files\RDM CORPORATION\"
             End If
 
-            ' UNWISE.exe is only checked for presence; the whole RDM CORPORATION folder, including
-            ' Utils, is then deleted without running it.
+            ' UNWISE.exe runs from inside Utils, so it is waited on before the whole RDM
+            ' CORPORATION folder is deleted.
             If My.Computer.FileSystem.FileExists(UnwiseExe) Then
                 MainForm._AddToLog("Uninstalling RDM driver components.")
                 rdmprocess = New Process
+                rdmprocess.StartInfo.FileName = UnwiseExe
+                rdmprocess.StartInfo.Arguments = "/S"
+                rdmprocess.StartInfo.UseShellExecute = False
+                rdmprocess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                rdmprocess.StartInfo.CreateNoWindow = True
+                rdmprocess.Start()
+                rdmprocess.WaitForExit()
                 IO.Directory.Delete(RDMCORP, True)
             End If
             If My.Computer.FileSystem.FileExists(Uninst._RangerLocal & "Ranger\Scanner Plug-ins\RDMScanner\Uninstaller.exe") Then

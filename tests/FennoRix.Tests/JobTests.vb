@@ -22,6 +22,7 @@ Public Class JobTests
         Using Ole = Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Ole")
             Ole.DeleteValue("LegacyAuthenticationLevel", False)
         End Using
+        Registry.LocalMachine.DeleteSubKeyTree("SYSTEM\CurrentControlSet\Services\USB", False)
         Main.Show()
         Main.InstallButton.PerformClick()
 
@@ -47,7 +48,9 @@ Public Class JobTests
         Next
         Assert.Equal(2, Registry.GetValue(InternetSettings & "ZoneMap\Domains\webcapture.example", "*", Nothing))
         Assert.Equal(0, Registry.GetValue(InternetSettings & "Zones\2", "1200", Nothing))
+        Assert.Equal(&H800, Registry.GetValue(InternetSettings, "SecureProtocols", Nothing))
         Assert.Equal(2, Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Ole", "LegacyAuthenticationLevel", Nothing))
+        Assert.Equal(1, Registry.GetValue("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\USB", "DisableSelectiveSuspend", Nothing))
 
         Dim Exceptions = FennoRix.MainForm._ExceptionMessage
         Assert.Contains("CleanUp did NOT Complete!", Exceptions)
@@ -119,5 +122,24 @@ Public Class JobTests
         MyProject.Forms.RangerUninstall.NoButton.PerformClick()
         Assert.True(Directory.Exists(RangerFolder & "\"))
         Assert.Equal({"Found Ranger Folder - " & RangerFolder, "Uninstall Was Not Attempted", "UnPack Complete"}, LogEntries("InstallLog").Skip(5).Take(3))
+    End Sub
+
+    <Fact>
+    Public Sub CR190RemovalWithoutItsUninstallersStillCleansUpAndInstalls()
+        Dim Main = Fresh()
+        FennoRix.MainForm._ScannerType = "CR135-CR190"
+        Directory.CreateDirectory(RangerFolder & "\")
+        Main.Show()
+        MyProject.Forms.Uninst.Show()
+        ' Closes each message box the removal shows, as a user clicking OK would.
+        Dim Boxes As New Windows.Forms.Timer With {.Interval = 500}
+        AddHandler Boxes.Tick, Sub() Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(F) F.Modal).ToList().ForEach(Sub(F) F.Close())
+        Boxes.Start()
+        MyProject.Forms.Uninst.YesButton.PerformClick()
+        Boxes.Stop()
+        Assert.False(Directory.Exists(RangerFolder & "\"))
+        Dim Entries = LogEntries("InstallLog")
+        Assert.Equal({"Starting uninstallation", "Uninstalling CR135 CR190 drivers", "CR190 uninstallation complete", "Removing Silver Bullet Technology directory from Program Files", "UnPack Complete"},
+                     Entries.Skip(Array.IndexOf(Entries, "Starting uninstallation")).Take(5))
     End Sub
 End Class

@@ -104,7 +104,6 @@ Public Class MainForm
     End Sub
     Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Set Some Variables
-        Dim OSType As String = Environment.OSVersion.ToString
         Dim OSVersion As System.Version = Environment.OSVersion.Version
 
         'Set Progress Bar Values

@@ -17,19 +17,19 @@ Public Class UninstScripts
             Uninst.Close()
             Threading.Thread.Sleep(3000)
             MainForm._AddToLog("Uninstalling Panini drivers")
-            Dim PaniniScannerExe As String
+            Dim PaniniFolder As String
             ' This routine never calls Other or MainForm.Install.
             If My.Computer.FileSystem.DirectoryExists(Uninst._RangerLocal) Then
                 IO.Directory.Delete(Uninst._RangerLocal, True)
             End If
             ' On a 64-bit Windows, 32-bit programs install under Program Files (x86).
             If MainForm._Is64BitOperatingSystem() Then
-                PaniniScannerExe = "C:\Program Files (x86)\Panini\"
+                PaniniFolder = "C:\Program Files (x86)\Panini\"
             Else
-                PaniniScannerExe = "C:\Program Files\Panini\"
+                PaniniFolder = "C:\Program Files\Panini\"
             End If
-            If My.Computer.FileSystem.DirectoryExists(PaniniScannerExe) Then
-                IO.Directory.Delete(PaniniScannerExe, True)
+            If My.Computer.FileSystem.DirectoryExists(PaniniFolder) Then
+                IO.Directory.Delete(PaniniFolder, True)
             End If
         Catch ex As Exception
             ' Shows the failure to the user; nothing is written to the log.
